@@ -206,6 +206,15 @@ Public Class Form1
     End Sub
 
 
+    Private Sub ListBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles ListBox1.MouseDown
+        'il tasto destro sceglie la voce sotto il puntatore senza caricarla, per Elimina / Seleziona del menu contestuale
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
+            RemoveHandler ListBox1.SelectedIndexChanged, AddressOf ListBox1_SelectedIndexChanged
+            ListBox1.SelectedIndex = ListBox1.IndexFromPoint(e.X, e.Y)
+            AddHandler ListBox1.SelectedIndexChanged, AddressOf ListBox1_SelectedIndexChanged
+        End If
+    End Sub
+
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         ' il messaggio txtlng serve a bloccare l'evento in caso di cancellazione dopo la selezione di un testo (evento non voluto)
         txtlng = IIf(e.KeyChar = Chr(8), 0, TextBox1.SelectionLength)

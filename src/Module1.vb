@@ -105,6 +105,10 @@ Module Module1
   End Function
 
   Public Sub htmlhelp()
-    Process.Start(returnpath() & "\readme.htm", "")
+    If Environment.OSVersion.Platform = PlatformID.Unix Then
+      Process.Start("xdg-open", """" & returnpath() & "/readme.htm""")
+    Else
+      Process.Start(returnpath() & "\readme.htm", "")
+    End If
   End Sub
 End Module
