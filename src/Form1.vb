@@ -267,6 +267,9 @@ Public Class Form1
             workfile.WriteEndDocument()
             workfile.Flush()
             workfile.Close()
+            ' The text loaded with Apri moves up a row when an earlier row goes, and is new again when its own row goes.
+            If Module1.current = current Then Module1.current = -1
+            If Module1.current > current Then Module1.current = Module1.current - 1
         Catch ex As Exception
             MessageBox.Show("non è possibile salvare più di 100 palindromi")
         End Try

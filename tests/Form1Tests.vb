@@ -129,6 +129,13 @@ Public Class Form1Tests
         f.MenuItem6.PerformClick()
         Assert.Equal("ama|ma", f.TextBox1.Text)
         Assert.Equal(1L, current)
+        ' Deleting an earlier row keeps the loaded text on its own row.
+        f.MenuItem4.PerformClick()
+        RightClick(0)
+        f.MenuItem5.PerformClick()
+        f.TextBox1.Text = "amo"
+        ClickAnswering(f.MenuItem3, "", DialogResult.Yes)
+        Assert.Equal({"amo|ma/5/Tre"}, Rows())
     End Sub
 
     <Fact>
