@@ -57,7 +57,7 @@ Public Class Form1
             TextBox1_TextChanged(sender, e)   'richiamo l'evento textchanged per aggiornare il campo label della lunghezza residua
             ' readdata resets acounter and reloads myarray from the file, so current and acounter
             ' index the reloaded rows.
-            readdata() 'copio tutto il file nella memory array table
+            If Not readdata() Then Exit Sub 'copio tutto il file nella memory array table
             If current > -1 Then ' Controllo se il testo è stato preso da apri altrimenti lo memorizzo come nuovo
                 titst = myarray(current, 2)
                 r = MsgBox("Sovrascrivere il precedente '" & myarray(current, 2) & "' ?", MsgBoxStyle.YesNo)
@@ -119,8 +119,8 @@ Public Class Form1
 
     End Sub
 
-    Private Sub readdata()
-        ' legge il documento hvall.xml e lo scrive nella work table
+    Private Function readdata() As Boolean
+        ' legge il documento hvall.xml e lo scrive nella work table; False se il file c'è ma non si legge tutto
         Dim xtrwork As XmlTextReader = New XmlTextReader(returnpath() & "\hvall.xml")
         ' With no resolver, external DTDs or entities referenced by the file are not fetched.
         xtrwork.XmlResolver = Nothing
@@ -155,14 +155,16 @@ Public Class Form1
             xtrwork.Close()
 
         Catch ex As Exception
+            xtrwork.Close()
             ' A missing file on first use throws before any row is read; acounter is then 0 and no
             ' message is shown.
-            If acounter > 0 Then
+            If Not TypeOf ex Is FileNotFoundException Then
                 MessageBox.Show("Errore: " & ex.Message.ToString())     'in caso di errore dovuto a qualsiasi ragione file corrotto, caricamento fallito etc visualizza messaggio
+                Return False
             End If
         End Try
-
-    End Sub
+        Return True
+    End Function
 
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         Dim i As Integer
@@ -245,7 +247,7 @@ Public Class Form1
         'per effettuare una cancellazione devo salvare tut il file senza la quota cancellata
         Dim i As Long
         Try
-            readdata() 'copio tutto il file nella memory array table
+            If Not readdata() Then Exit Sub 'copio tutto il file nella memory array table
             Dim workfile As New XmlTextWriter(returnpath() & "\hvall.xml", Nothing)
             workfile.Formatting = Formatting.Indented
             workfile.Namespaces = True

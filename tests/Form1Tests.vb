@@ -72,11 +72,17 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Salva_writes_the_titled_row_and_an_emptied_title_writes_nothing()
+    Public Sub Salva_writes_the_titled_row_and_an_emptied_title_or_a_damaged_file_writes_nothing()
         Save("abc", "Prova")
         Assert.Equal({"abc|ba/5/Prova"}, Rows())
         Save("ama", "")
         Assert.Equal({"abc|ba/5/Prova"}, Rows())
+        File.WriteAllText(xml, File.ReadAllText(xml).Replace("</palyndromes>", ""))
+        Dim damaged As String = File.ReadAllText(xml)
+        f.MenuItem1.PerformClick()
+        f.TextBox1.Text = "otto"
+        ClickAnswering(f.MenuItem3, "Due", DialogResult.OK)
+        Assert.Equal(damaged, File.ReadAllText(xml))
     End Sub
 
     <Fact>
@@ -136,6 +142,12 @@ Public Class Form1Tests
         f.TextBox1.Text = "amo"
         ClickAnswering(f.MenuItem3, "", DialogResult.Yes)
         Assert.Equal({"amo|ma/5/Tre"}, Rows())
+        File.WriteAllText(xml, File.ReadAllText(xml).Replace("</palyndromes>", ""))
+        Dim damaged As String = File.ReadAllText(xml)
+        ClickAnswering(f.MenuItem4, "", DialogResult.OK)
+        RightClick(0)
+        ClickAnswering(f.MenuItem5, "", DialogResult.OK)
+        Assert.Equal(damaged, File.ReadAllText(xml))
     End Sub
 
     <Fact>
