@@ -111,9 +111,11 @@ Public Class Form1
             workfile.Flush()
             workfile.Close()
 
-        Catch ex As Exception
-            ' Every exception raised in the save path shows this same message.
+        Catch ex As IndexOutOfRangeException
+            ' myarray holds no more rows.
             MessageBox.Show("non è possibile salvare più di 100 palindromi")
+        Catch ex As Exception
+            MessageBox.Show("Errore: " & ex.Message)
         End Try
 
 
@@ -273,7 +275,7 @@ Public Class Form1
             If Module1.current = current Then Module1.current = -1
             If Module1.current > current Then Module1.current = Module1.current - 1
         Catch ex As Exception
-            MessageBox.Show("non è possibile salvare più di 100 palindromi")
+            MessageBox.Show("Errore: " & ex.Message)
         End Try
     End Sub
 
