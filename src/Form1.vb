@@ -242,10 +242,7 @@ Public Class Form1
         enablemenu(True)
     End Sub
 
-    ''' <summary>
-    ''' The parameter named current hides the form field of the same name inside this method.
-    ''' </summary>
-    Private Sub deldata(ByVal current As Long)
+    Private Sub deldata(ByVal index As Long)
         'per effettuare una cancellazione devo salvare tut il file senza la quota cancellata
         Dim i As Long
         Try
@@ -257,7 +254,7 @@ Public Class Form1
             workfile.WriteStartDocument(False)
             workfile.WriteStartElement("palyndromes")
             For i = 0 To acounter - 1
-                If i <> current Then
+                If i <> index Then
                     workfile.WriteStartElement("row", Nothing)
                     workfile.WriteStartElement("col", Nothing)
                     workfile.WriteAttributeString("quote", myarray(i, 0))
@@ -272,8 +269,8 @@ Public Class Form1
             workfile.Flush()
             workfile.Close()
             ' The text loaded with Apri moves up a row when an earlier row goes, and is new again when its own row goes.
-            If Module1.current = current Then Module1.current = -1
-            If Module1.current > current Then Module1.current = Module1.current - 1
+            If current = index Then current = -1
+            If current > index Then current = current - 1
         Catch ex As Exception
             MessageBox.Show("Errore: " & ex.Message)
         End Try
