@@ -126,24 +126,14 @@ Public Class Form1
         Dim xtrwork As XmlTextReader = New XmlTextReader(returnpath() & "\hvall.xml")
         ' With no resolver, external DTDs or entities referenced by the file are not fetched.
         xtrwork.XmlResolver = Nothing
-        Dim si, r As Integer
-        Dim ln As Long   'lunghezza
-        Dim qt As Integer   'numero di quote da aggiungere
-        si = 0
-        ln = 0
-        qt = 0
+        Dim r As Integer
         acounter = 0
         Try
             While xtrwork.Read()
                 Select Case xtrwork.NodeType
                     Case XmlNodeType.Element
                         Select Case xtrwork.Name
-                            Case "row"
-                                si = si + 1
-                                qt = 0
-                                ln = ln + 1
                             Case "col"
-                                qt = qt + 1
                                 ' Attribute index r becomes the column, so a col with attributes
                                 ' in another order fills the wrong columns.
                                 For r = 0 To xtrwork.AttributeCount - 1
