@@ -151,7 +151,7 @@ Public Class Form1
             ' A missing file on first use throws before any row is read; acounter is then 0 and no
             ' message is shown.
             If Not TypeOf ex Is FileNotFoundException Then
-                MessageBox.Show("Errore: " & ex.Message.ToString())     'in caso di errore dovuto a qualsiasi ragione file corrotto, caricamento fallito etc visualizza messaggio
+                MessageBox.Show("Errore: " & ex.Message)     'in caso di errore dovuto a qualsiasi ragione file corrotto, caricamento fallito etc visualizza messaggio
                 Return False
             End If
         End Try
