@@ -211,7 +211,7 @@ Public Class Form1
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         ' il messaggio txtlng serve a bloccare l'evento in caso di cancellazione dopo la selezione di un testo (evento non voluto)
-        txtlng = IIf(e.KeyChar = Chr(8), 0, TextBox1.SelectionLength)
+        txtlng = IIf(e.KeyChar = ControlChars.Back, 0, TextBox1.SelectionLength)
     End Sub
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
