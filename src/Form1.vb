@@ -48,7 +48,7 @@ Public Class Form1
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         ' Salva la registrazione corrente sul file hvall.xml (il file non potrà avere più di 100 registrazioni)
-        Dim i As box = New box
+        Dim titlebox As box = New box
         Dim ind As Long  'index della registrazione
         Dim r As Long    'variabile di validazione in caso di sovrascrittura
 
@@ -65,7 +65,7 @@ Public Class Form1
                     ind = current
                 Else
                     titst = myarray(current, 0)
-                    i.ShowDialog()
+                    titlebox.ShowDialog()
                     ' If titst is empty after the dialog, nothing is saved and the file is left
                     ' untouched.
                     If Len(titst) = 0 Then Exit Sub
@@ -75,7 +75,7 @@ Public Class Form1
                 End If
             Else  'altrimenti inserisco nuova voce nella mia array table 
                 titst = TextBox1.Text
-                i.ShowDialog()
+                titlebox.ShowDialog()
                 If Len(titst) = 0 Then Exit Sub
                 ind = acounter
                 acounter = acounter + 1
