@@ -8,10 +8,8 @@ Module Module1
   Public backc As Color = Color.Gold
   Public Function returnpath() As String
     Dim currentfullname As String
-    Dim returnp As String
     currentfullname = Reflection.Assembly.GetExecutingAssembly.GetModules()(0).FullyQualifiedName
-    returnp = System.IO.Path.GetDirectoryName(currentfullname)
-    returnpath = returnp
+    returnpath = System.IO.Path.GetDirectoryName(currentfullname)
   End Function
   Function hvall(ByVal tst As String, ByVal posx As Long) As String
     Dim res As String
