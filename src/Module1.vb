@@ -98,8 +98,6 @@ Module Module1
       final1 = final1 & Mid(finalres, i, 1)
     Next
     hvall = Microsoft.VisualBasic.Left(tst, pos1 - 1) & "|" & final1
-    Exit Function
-
   End Function
 
   Public Sub htmlhelp()
